@@ -65,7 +65,7 @@ Public Class Form1
             ' The dump always shows 8192 bytes as 512 rows of 16, whatever the file size.
             go = 8192
 
-            DataGridView1.Columns.Item("Ascii").Width = 120
+            DataGridView1.Columns.Item("ascii").Width = 120
             sizeLabel.Text = "Size: " & databuffer.Count.ToString & " bytes"
             Do While databytecounter < go
                 rowtoadd.Clear()

@@ -1,0 +1,70 @@
+Public Class FileJobsTests
+    Private Shared Function TempBin(size As Integer) As String
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".bin")
+        File.WriteAllBytes(path, Enumerable.Range(0, size).Select(Function(i) CByte(i Mod 251)).ToArray())
+        Return path
+    End Function
+
+    Private Shared Function Cells(form As Form1, row As Integer) As String()
+        Return form.DataGridView1.Rows(row).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub OpenShowsAn8KBFileAsADump()
+        Dim path = TempBin(8192)
+        Dim form As New Form1()
+        ChooseFile(path, "Open")
+        form.OpenToolStripMenuItem.PerformClick()
+
+        Assert.Equal(512, form.DataGridView1.Rows.Count)
+        Assert.Equal({"00000000", "00", "01", "02", "03", "04", "05", "06", "07", "08", "09", "0A", "0B", "0C", "0D", "0E", "0F", "................"}, Cells(form, 0))
+        ' Bytes 0x20 to 0x7E show as text; 0x7F and above as dots.
+        Assert.Equal(" !""#$%&'()*+,-./", Cells(form, 2)(17))
+        Assert.Equal("pqrstuvwxyz{|}~.", Cells(form, 7)(17))
+        Assert.Equal("File: " & path, form.filenamelabel.Text)
+        Assert.Equal("Size: 8192 bytes", form.sizeLabel.Text)
+    End Sub
+
+    <Theory>
+    <InlineData("High ROM", 8192)>
+    <InlineData("Low ROM", 0)>
+    Public Sub OpenOfA16KBFileShowsTheHalfDialog1Chooses(half As String, offset As Integer)
+        Dim path = TempBin(16384)
+        Dim form As New Form1()
+        ChooseFile(path, "Open")
+        Answer("Select ROM", Sub(w) Press(w, half))
+        form.OpenToolStripMenuItem.PerformClick()
+
+        Assert.Equal("File: " & path & " (" & half & ")", form.filenamelabel.Text)
+        Assert.Equal("Size: 8192 bytes", form.sizeLabel.Text)
+        Assert.Equal((offset Mod 251).ToString("X2"), Cells(form, 0)(1))
+        Assert.Equal(((offset + 8191) Mod 251).ToString("X2"), Cells(form, 511)(16))
+    End Sub
+
+    <Fact>
+    Public Sub SaveWritesTheBytesOnShow()
+        Dim path = TempBin(16384)
+        Dim saved = IO.Path.ChangeExtension(path, ".saved.bin")
+        Dim form As New Form1()
+        ChooseFile(path, "Open")
+        Answer("Select ROM", Sub(w) Press(w, "High ROM"))
+        form.OpenToolStripMenuItem.PerformClick()
+        ChooseFile(saved, "Save")
+        form.SaveToolStripMenuItem.PerformClick()
+
+        Assert.Equal(File.ReadAllBytes(path).Skip(8192), File.ReadAllBytes(saved))
+    End Sub
+
+    <Fact>
+    Public Sub SaveWithNothingLoadedRefuses()
+        Dim form As New Form1()
+        Dim refused = False
+        Answer("Nothing to save", Sub(w)
+                                      refused = True
+                                      Press(w, "OK")
+                                  End Sub)
+        form.SaveToolStripMenuItem.PerformClick()
+
+        Assert.True(refused)
+    End Sub
+End Class
