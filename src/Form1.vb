@@ -194,7 +194,8 @@ Public Class Form1
         statuslabel.Visible = False
         DataGridView1.Rows.Clear()
         ' Discards stale input before sending the read command 3.
-        Dim readstring As String = mySerialPort.ReadExisting
+        Dim readstring As String = ""
+        If mySerialPort.BytesToRead > 0 Then readstring = mySerialPort.ReadExisting
         mySerialPort.Write(Chr(&H3))
         readstring = ""
         Dim go As Long
@@ -308,7 +309,8 @@ Public Class Form1
         pbar1.Maximum = 127
         pbar1.Value = 0
 
-        Dim readstring As String = mySerialPort.ReadExisting
+        Dim readstring As String = ""
+        If mySerialPort.BytesToRead > 0 Then readstring = mySerialPort.ReadExisting
         mySerialPort.Write(Chr(mode))
         ' The clock restarts here, so the elapsed time includes the 100 ms pause given to the
         ' programmer after the mode byte.
@@ -336,7 +338,7 @@ Public Class Form1
 
             ' Drains any remaining reply text so it is not read as the next chunk's
             ' acknowledgement.
-            readstring = mySerialPort.ReadExisting
+            If mySerialPort.BytesToRead > 0 Then readstring = mySerialPort.ReadExisting
             Application.DoEvents()
 
         Next

@@ -1,3 +1,6 @@
+' Windows Forms runs one test at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Answers the modal windows that Form1 opens (file dialogs, Dialog1, message boxes) as a person
 ''' would: a Windows Forms timer started before the call ticks inside the window's own loop.
@@ -25,6 +28,11 @@ Friend Module Person
 
     Sub Press(w As Control, text As String)
         Find(Of Button)(w, text).PerformClick()
+    End Sub
+
+    ''' <summary>Clicks a button of a form that was never shown, where PerformClick does nothing.</summary>
+    Sub Click(button As Button)
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(button, {EventArgs.Empty})
     End Sub
 
     Function Find(Of T As Control)(parent As Control, text As String, Optional top As Integer = -1) As T
