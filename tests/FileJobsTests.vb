@@ -1,8 +1,6 @@
 Public Class FileJobsTests
-    Private Shared Function TempBin(size As Integer) As String
-        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".bin")
-        File.WriteAllBytes(path, Enumerable.Range(0, size).Select(Function(i) CByte(i Mod 251)).ToArray())
-        Return path
+    Private Shared Function Pattern(size As Integer) As Byte()
+        Return Enumerable.Range(0, size).Select(Function(i) CByte(i Mod 251)).ToArray()
     End Function
 
     Private Shared Function Cells(form As Form1, row As Integer) As String()
@@ -11,10 +9,8 @@ Public Class FileJobsTests
 
     <Fact>
     Public Sub OpenShowsAn8KBFileAsADump()
-        Dim path = TempBin(8192)
         Dim form As New Form1()
-        ChooseFile(path, "Open")
-        form.OpenToolStripMenuItem.PerformClick()
+        Dim path = OpenFile(form, Pattern(8192))
 
         Assert.Equal(512, form.DataGridView1.Rows.Count)
         Assert.Equal({"00000000", "00", "01", "02", "03", "04", "05", "06", "07", "08", "09", "0A", "0B", "0C", "0D", "0E", "0F", "................"}, Cells(form, 0))
@@ -29,11 +25,9 @@ Public Class FileJobsTests
     <InlineData("High ROM", 8192)>
     <InlineData("Low ROM", 0)>
     Public Sub OpenOfA16KBFileShowsTheHalfDialog1Chooses(half As String, offset As Integer)
-        Dim path = TempBin(16384)
         Dim form As New Form1()
-        ChooseFile(path, "Open")
         Answer("Select ROM", Sub(w) Press(w, half))
-        form.OpenToolStripMenuItem.PerformClick()
+        Dim path = OpenFile(form, Pattern(16384))
 
         Assert.Equal("File: " & path & " (" & half & ")", form.filenamelabel.Text)
         Assert.Equal("Size: 8192 bytes", form.sizeLabel.Text)
@@ -43,12 +37,10 @@ Public Class FileJobsTests
 
     <Fact>
     Public Sub SaveWritesTheBytesOnShow()
-        Dim path = TempBin(16384)
-        Dim saved = IO.Path.ChangeExtension(path, ".saved.bin")
         Dim form As New Form1()
-        ChooseFile(path, "Open")
         Answer("Select ROM", Sub(w) Press(w, "High ROM"))
-        form.OpenToolStripMenuItem.PerformClick()
+        Dim path = OpenFile(form, Pattern(16384))
+        Dim saved = IO.Path.ChangeExtension(path, ".saved.bin")
         ChooseFile(saved, "Save")
         form.SaveToolStripMenuItem.PerformClick()
 

@@ -20,11 +20,20 @@ Friend Module Person
     ''' <summary>Types path into a file dialog's "File name:" box and presses its button.</summary>
     Sub ChooseFile(path As String, button As String)
         Answer(Nothing, Sub(w)
-                   Dim label = Find(Of Label)(w, "File name:")
-                   Find(Of ComboBox)(w, Nothing, label.Top).Text = path
-                   Press(w, button)
-               End Sub)
+                            Dim label = Find(Of Label)(w, "File name:")
+                            Find(Of ComboBox)(w, Nothing, label.Top).Text = path
+                            Press(w, button)
+                        End Sub)
     End Sub
+
+    ''' <summary>Writes bytes to a new temporary .bin, opens it with File > Open and returns its path.</summary>
+    Function OpenFile(form As Form1, bytes As Byte()) As String
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".bin")
+        File.WriteAllBytes(path, bytes)
+        ChooseFile(path, "Open")
+        form.OpenToolStripMenuItem.PerformClick()
+        Return path
+    End Function
 
     Sub Press(w As Control, text As String)
         Find(Of Button)(w, text).PerformClick()

@@ -1,10 +1,7 @@
 Public Class SerialJobsTests
     Private Shared Function Opened(bytes As Byte()) As Form1
-        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".bin")
-        File.WriteAllBytes(path, bytes)
         Dim form As New Form1()
-        ChooseFile(path, "Open")
-        form.OpenToolStripMenuItem.PerformClick()
+        OpenFile(form, bytes)
         Return form
     End Function
 
