@@ -55,9 +55,8 @@ Public Class Form1
                     databuffer.InsertRange(0, filebuffer.GetRange(0, filebuffer.Count))
                 Else
                     filenamelabel.Text &= " (High ROM)"
-                    ' The high half is file bytes 8192 to 16383, so this needs a file of at least
-                    ' 16384 bytes.
-                    filebuffer.InsertRange(0, databuffer.GetRange(8192, 8192))
+                    ' The high half is file bytes 8192 to 16383, or to the end of a shorter file.
+                    filebuffer.InsertRange(0, databuffer.GetRange(8192, Math.Min(8192, databuffer.Count - 8192)))
                     databuffer.Clear()
                     databuffer.InsertRange(0, filebuffer.GetRange(0, filebuffer.Count))
                 End If
@@ -67,6 +66,8 @@ Public Class Form1
 
             DataGridView1.Columns.Item("ascii").Width = 120
             sizeLabel.Text = "Size: " & databuffer.Count.ToString & " bytes"
+            ' Less than 8192 bytes is filled up with &HFF, the erased value, for the dump, Write and Verify.
+            If databuffer.Count < 8192 Then databuffer.AddRange(Enumerable.Repeat(CByte(&HFF), 8192 - databuffer.Count))
             Do While databytecounter < go
                 rowtoadd.Clear()
                 textascii = ""
@@ -103,17 +104,18 @@ Public Class Form1
             ComboBox1.Items.Add(port)
             ComboBox1.Text = port
         Next
-        ' Command line is "<port> <binfile>", split on spaces. It connects first so that the file
-        ' load enables Write, and it sets the file name before opening so no dialog appears.
-        ' Timer1 then starts the unattended write.
+        ' Command line is "<port> <binfile>", split at the first space, so the file name may hold
+        ' spaces and quotes around it are dropped. It connects first so that the file load enables
+        ' Write, and it sets the file name before opening so no dialog appears. Once connected,
+        ' Timer1 starts the unattended write.
         If Command.Length > 1 Then
-            Dim parameters = Command.Split(" ")
+            Dim parameters = Command.Split({" "c}, 2)
             If parameters.Length > 1 Then
                 ComboBox1.Text = parameters(0)
                 connectbutton_Click(sender, e)
-                binFileFromArgument = parameters(1)
+                binFileFromArgument = parameters(1).Trim(""""c)
                 OpenToolStripMenuItem_Click(sender, e)
-                Timer1.Enabled = True
+                Timer1.Enabled = connected
             End If
         End If
     End Sub
@@ -140,10 +142,18 @@ Public Class Form1
             ' Code page 28591 maps each char 0-255 to the byte of the same value, so the
             ' single-char commands written with Chr go out as one raw byte each.
             mySerialPort.Encoding = System.Text.Encoding.GetEncoding(28591)
-            mySerialPort.Open()
+            ' Waits up to 5 seconds for the programmer's first line, which is shown as its identity.
+            mySerialPort.ReadTimeout = 5000
             Dim Readstring As String = ""
-            ' Blocks until the programmer sends its first line, which is shown as its identity.
-            Readstring = mySerialPort.ReadLine
+            Try
+                mySerialPort.Open()
+                Readstring = mySerialPort.ReadLine
+            Catch ex As Exception
+                ' A missing or busy port, or one where no programmer answers, leaves it disconnected.
+                mySerialPort.Close()
+                MsgBox(ex.Message, MsgBoxStyle.ApplicationModal, "Not Connected")
+                Exit Sub
+            End Try
             connectionlabel.Text = "Connected to: " & Readstring
             Me.connectbutton.Text = "Close"
             readbutton.Enabled = True

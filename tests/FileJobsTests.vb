@@ -36,6 +36,21 @@ Public Class FileJobsTests
     End Sub
 
     <Fact>
+    Public Sub OpenFillsAFileOrHighHalfUnder8KBUpWithFF()
+        Dim form As New Form1()
+        OpenFile(form, Pattern(100))
+        Assert.Equal("Size: 100 bytes", form.sizeLabel.Text)
+        Assert.Equal({"63", "FF"}, Cells(form, 6).Skip(4).Take(2))
+        Assert.Equal("FF", Cells(form, 511)(16))
+
+        Answer("Select ROM", Sub(w) Press(w, "High ROM"))
+        OpenFile(form, Pattern(12000))
+        Assert.Equal("Size: 3808 bytes", form.sizeLabel.Text)
+        Assert.Equal((11999 Mod 251).ToString("X2"), Cells(form, 237)(16))
+        Assert.Equal("FF", Cells(form, 238)(1))
+    End Sub
+
+    <Fact>
     Public Sub SaveWritesTheBytesOnShow()
         Dim form As New Form1()
         Answer("Select ROM", Sub(w) Press(w, "High ROM"))

@@ -23,6 +23,29 @@ Public Class SerialJobsTests
     End Sub
 
     <Fact>
+    Public Sub ConnectToAMissingOrSilentPortSaysWhyAndStaysDisconnected()
+        Dim silent = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Dim socat = Process.Start("socat", $"PTY,link={silent},raw,echo=0 EXEC:""sleep 30""")
+        Do Until File.Exists(silent)
+            Threading.Thread.Sleep(50)
+        Loop
+        For Each port In {silent & ".missing", silent}
+            Dim form As New Form1()
+            Dim said = False
+            Answer("Not Connected", Sub(w)
+                                        said = True
+                                        Press(w, "OK")
+                                    End Sub)
+            form.ComboBox1.Text = port
+            Click(form.connectbutton)
+            Assert.True(said)
+            Assert.Equal("Not Connected", form.connectionlabel.Text)
+            Assert.Equal({False, False, False, False, False, False}, Enabled(form))
+        Next
+        socat.Kill()
+    End Sub
+
+    <Fact>
     Public Sub WriteStoresTheFileInTheImage()
         Using board As New StandIn()
             Dim data = StandIn.Bytes(8192, 7)
@@ -101,10 +124,10 @@ Public Class SerialJobsTests
     <Fact>
     Public Sub UnattendedWriteWritesTheLowHalfAndExits()
         Using board As New StandIn()
-            Dim path = IO.Path.Combine(board.Folder, "rom.bin")
+            Dim path = IO.Path.Combine(board.Folder, "my rom.bin")
             Dim data = StandIn.Bytes(16384, 7)
             File.WriteAllBytes(path, data)
-            Dim program = Process.Start(New ProcessStartInfo("mono", $"""{IO.Path.Combine(StandIn.Root, "src", "bin", "Debug", "net48", "EEPROMProgrammer.exe")}"" {board.Port} {path}") With {.UseShellExecute = False})
+            Dim program = Process.Start(New ProcessStartInfo("mono", $"""{IO.Path.Combine(StandIn.Root, "src", "bin", "Debug", "net48", "EEPROMProgrammer.exe")}"" {board.Port} ""{path}""") With {.UseShellExecute = False})
             Assert.True(program.WaitForExit(60000))
             Assert.Equal(data.Take(8192), File.ReadAllBytes(board.Image))
         End Using
