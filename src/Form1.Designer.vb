@@ -40,10 +40,10 @@ Partial Class Form1
         b9 = New DataGridViewTextBoxColumn()
         b10 = New DataGridViewTextBoxColumn()
         b11 = New DataGridViewTextBoxColumn()
-        B12 = New DataGridViewTextBoxColumn()
-        B13 = New DataGridViewTextBoxColumn()
-        B15 = New DataGridViewTextBoxColumn()
-        b16 = New DataGridViewTextBoxColumn()
+        b12 = New DataGridViewTextBoxColumn()
+        b13 = New DataGridViewTextBoxColumn()
+        b14 = New DataGridViewTextBoxColumn()
+        b15 = New DataGridViewTextBoxColumn()
         ascii = New DataGridViewTextBoxColumn()
         MenuStrip1 = New MenuStrip()
         FileToolStripMenuItem = New ToolStripMenuItem()
@@ -88,7 +88,7 @@ Partial Class Form1
         DataGridView1.AllowUserToAddRows = False
         DataGridView1.AllowUserToDeleteRows = False
         DataGridView1.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        DataGridView1.Columns.AddRange(New DataGridViewColumn() {addr, b0, b1, b2, b3, b4, b5, b6, b7, b8, b9, b10, b11, B12, B13, B15, b16, ascii})
+        DataGridView1.Columns.AddRange(New DataGridViewColumn() {addr, b0, b1, b2, b3, b4, b5, b6, b7, b8, b9, b10, b11, b12, b13, b14, b15, ascii})
         DataGridViewCellStyle1.Alignment = DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle1.BackColor = SystemColors.Window
         DataGridViewCellStyle1.Font = New Font("Cascadia Mono", 9.75F, FontStyle.Regular, GraphicsUnit.Point, CByte(0))
@@ -212,37 +212,37 @@ Partial Class Form1
         b11.SortMode = DataGridViewColumnSortMode.NotSortable
         b11.Width = 40
         ' 
-        ' B12
+        ' b12
         ' 
-        B12.HeaderText = "C"
-        B12.Name = "B12"
-        B12.ReadOnly = True
-        B12.SortMode = DataGridViewColumnSortMode.NotSortable
-        B12.Width = 40
+        b12.HeaderText = "C"
+        b12.Name = "b12"
+        b12.ReadOnly = True
+        b12.SortMode = DataGridViewColumnSortMode.NotSortable
+        b12.Width = 40
         ' 
-        ' B13
+        ' b13
         ' 
-        B13.HeaderText = "D"
-        B13.Name = "B13"
-        B13.ReadOnly = True
-        B13.SortMode = DataGridViewColumnSortMode.NotSortable
-        B13.Width = 40
+        b13.HeaderText = "D"
+        b13.Name = "b13"
+        b13.ReadOnly = True
+        b13.SortMode = DataGridViewColumnSortMode.NotSortable
+        b13.Width = 40
         ' 
-        ' B15
+        ' b14
         ' 
-        B15.HeaderText = "E"
-        B15.Name = "B15"
-        B15.ReadOnly = True
-        B15.SortMode = DataGridViewColumnSortMode.NotSortable
-        B15.Width = 40
+        b14.HeaderText = "E"
+        b14.Name = "b14"
+        b14.ReadOnly = True
+        b14.SortMode = DataGridViewColumnSortMode.NotSortable
+        b14.Width = 40
         ' 
-        ' b16
+        ' b15
         ' 
-        b16.HeaderText = "F"
-        b16.Name = "b16"
-        b16.ReadOnly = True
-        b16.SortMode = DataGridViewColumnSortMode.NotSortable
-        b16.Width = 40
+        b15.HeaderText = "F"
+        b15.Name = "b15"
+        b15.ReadOnly = True
+        b15.SortMode = DataGridViewColumnSortMode.NotSortable
+        b15.Width = 40
         ' 
         ' ascii
         ' 
@@ -482,7 +482,6 @@ Partial Class Form1
     Friend WithEvents connectbutton As Button
     Friend WithEvents connectionlabel As Label
     Friend WithEvents pbar1 As ProgressBar
-    Friend WithEvents TextBox1 As TextBox
     Friend WithEvents statuslabel As Label
     Friend WithEvents pbtimer As Timer
     Friend WithEvents resettimer As Timer
@@ -500,10 +499,10 @@ Partial Class Form1
     Friend WithEvents b9 As DataGridViewTextBoxColumn
     Friend WithEvents b10 As DataGridViewTextBoxColumn
     Friend WithEvents b11 As DataGridViewTextBoxColumn
-    Friend WithEvents B12 As DataGridViewTextBoxColumn
-    Friend WithEvents B13 As DataGridViewTextBoxColumn
-    Friend WithEvents B15 As DataGridViewTextBoxColumn
-    Friend WithEvents b16 As DataGridViewTextBoxColumn
+    Friend WithEvents b12 As DataGridViewTextBoxColumn
+    Friend WithEvents b13 As DataGridViewTextBoxColumn
+    Friend WithEvents b14 As DataGridViewTextBoxColumn
+    Friend WithEvents b15 As DataGridViewTextBoxColumn
     Friend WithEvents ascii As DataGridViewTextBoxColumn
     Friend WithEvents SaveFileDialog1 As SaveFileDialog
     Friend WithEvents Timer1 As Timer
