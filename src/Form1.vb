@@ -10,15 +10,14 @@ Public Class Form1
     End Sub
 
     Private Sub OpenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenToolStripMenuItem.Click
-        Dim themenuitems(18) As String
         Dim rowtoadd As New List(Of String)
         Dim databytecounter As Short = 0
         Dim textascii As String
-        Dim go As Long
+        Dim dumpsize As Long
         Dim binFile As String = ""
         DataGridView1.Rows.Clear()
         Dim filebuffer As New List(Of Byte)
-        Dim row, column As Integer
+        Dim column As Integer
         databytecounter = 0
         OpenFileDialog1.Title = "Open a bin file"
         OpenFileDialog1.Filter = "Bin Files|*.bin"
@@ -62,13 +61,13 @@ Public Class Form1
                 End If
             End If
             ' The dump always shows 8192 bytes as 512 rows of 16, whatever the file size.
-            go = 8192
+            dumpsize = 8192
 
             DataGridView1.Columns.Item("ascii").Width = 120
             sizeLabel.Text = "Size: " & databuffer.Count.ToString & " bytes"
             ' Less than 8192 bytes is filled up with &HFF, the erased value, for the dump, Write and Verify.
             If databuffer.Count < 8192 Then databuffer.AddRange(Enumerable.Repeat(CByte(&HFF), 8192 - databuffer.Count))
-            Do While databytecounter < go
+            Do While databytecounter < dumpsize
                 rowtoadd.Clear()
                 textascii = ""
                 rowtoadd.Add(databytecounter.ToString("X8"))
@@ -208,7 +207,6 @@ Public Class Form1
         If mySerialPort.BytesToRead > 0 Then readstring = mySerialPort.ReadExisting
         mySerialPort.Write(Chr(&H3))
         readstring = ""
-        Dim go As Long
         Dim textascii As String
         Dim StartTime As Date = Now
 
