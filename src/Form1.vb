@@ -66,7 +66,7 @@ Public Class Form1
             DataGridView1.Columns.Item("ascii").Width = 120
             sizeLabel.Text = "Size: " & databuffer.Count.ToString & " bytes"
             ' Less than 8192 bytes is filled up with &HFF, the erased value, for the dump, Write and Verify.
-            If databuffer.Count < 8192 Then databuffer.AddRange(Enumerable.Repeat(CByte(&HFF), 8192 - databuffer.Count))
+            If databuffer.Count < dumpsize Then databuffer.AddRange(Enumerable.Repeat(CByte(&HFF), dumpsize - databuffer.Count))
             Do While databytecounter < dumpsize
                 rowtoadd.Clear()
                 textascii = ""
